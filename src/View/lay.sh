@@ -13,4 +13,6 @@ for f in *.htm; do
   dd if="$f" of="$out/view.bin" bs=1 seek="$offset" conv=notrunc status=none
 done
 echo '101 RCDATA "view.bin"' > "$out/view.rc"
-llvm-rc -no-preprocess -fo "$out/view.res" "$out/view.rc"
+# Relative names: llvm-rc reads an absolute path such as /check/... as its /c option.
+cd "$out"
+llvm-rc -no-preprocess -fo view.res view.rc
