@@ -292,6 +292,7 @@ Public Class EMR_DoctorHome
                     If Not IsDBNull(dtMultDocs.Rows(0)("MHC_ADD1")) Then
                         strAdd = dtMultDocs.Rows(0)("MHC_ADD1")
                     End If
+                    lblHospitalAddress.InnerText = strAdd
                 End If
             End If
 
@@ -312,12 +313,13 @@ Public Class EMR_DoctorHome
                 If Len(strDoc) > 0 Then
                     objCriteria.Clear()
                     objCriteria.Add("DoCode", "like", strDoc, "")
-                    If objDocBLL.Retrieve(objCriteria).Count > 0 Then
+                    If objDocBLL.Retrieve(objCriteria).Count > 1 Then
                         lblDocName.InnerText = "Selected Doctor"
                         lblDocQualification.InnerText = ""
                         lblDocMobile.InnerText = ""
                         lblDocSpeciality.InnerText = StrConv(objDto.Speciality, VbStrConv.ProperCase)
                     ElseIf objDocBLL.Retrieve(objCriteria).Count = 1 Then
+                        objDto = objDocBLL.Retrieve(objCriteria)(0)
                         lblDocName.InnerText = objDto.Salutation & " " & StrConv(objDto.DocName, VbStrConv.ProperCase)
                         lblDocQualification.InnerText = objDto.DocQualification
                         lblDocMobile.InnerText = objDto.DocMobile
@@ -338,7 +340,7 @@ Public Class EMR_DoctorHome
                 If Len(strDryID) > 0 Then
                     objCriteria.Clear()
                     objCriteria.Add("DoCode", "=", strDryID, "")
-                    objDto = objDocBLL.Retrieve(objCriteria)(0)
+                    objDto = objDocBLL.Retrieve(objCriteria).FirstOrDefault()
                     If Not (objDto Is Nothing) Then
                         lblDocName.InnerText = objDto.Salutation & " " & StrConv(objDto.DocName, VbStrConv.ProperCase)
                         lblDocQualification.InnerText = objDto.DocQualification
@@ -392,12 +394,14 @@ Public Class EMR_DoctorHome
                         lblDocMobile.InnerText = ""
                         objCriteria.Clear()
                         objCriteria.Add("DoCode", "=", Session("DoCode"), "")
-                        objDto = objDocBLL.Retrieve(objCriteria)(0)
-                        lblDocSpeciality.InnerText = StrConv(objDto.Speciality, VbStrConv.ProperCase)
+                        objDto = objDocBLL.Retrieve(objCriteria).FirstOrDefault()
+                        If Not (objDto Is Nothing) Then
+                            lblDocSpeciality.InnerText = StrConv(objDto.Speciality, VbStrConv.ProperCase)
+                        End If
                     Else
                         objCriteria.Clear()
                         objCriteria.Add("DoCode", "=", hdnDocCodeTemp.Value, "")
-                        objDto = objDocBLL.Retrieve(objCriteria)(0)
+                        objDto = objDocBLL.Retrieve(objCriteria).FirstOrDefault()
                         If Not (objDto Is Nothing) Then
                             lblDocName.InnerText = objDto.Salutation & " " & StrConv(objDto.DocName, VbStrConv.ProperCase)
                             lblDocQualification.InnerText = objDto.DocQualification
@@ -437,7 +441,7 @@ Public Class EMR_DoctorHome
                                 strChecked = ""
                             End If
                         End If
-                        strTemp = strTemp & "<li data-docode=" & rowDocAdd("DO_CODE") & " data-docname=" & StrConv(Trim(rowDocAdd("DOC_NAME")), VbStrConv.ProperCase) & "><a href='#' " & strLiActive & " >" & rowDocAdd("DocSalutAlias") & " " & StrConv(Trim(rowDocAdd("DOC_NAME")), VbStrConv.ProperCase) & "<input type='checkbox' " & strChecked & " " & strLiActive & " style='float: right;margin-right: 19px;top: 3px;border-style: none;display:none'/></a></li>"
+                        strTemp = strTemp & "<li data-docode=" & rowDocAdd("DO_CODE") & " data-docname=""" & StrConv(Trim(rowDocAdd("DOC_NAME")), VbStrConv.ProperCase) & """><a href='#' " & strLiActive & " >" & rowDocAdd("DocSalutAlias") & " " & StrConv(Trim(rowDocAdd("DOC_NAME")), VbStrConv.ProperCase) & "<input type='checkbox' " & strChecked & " " & strLiActive & " style='float: right;margin-right: 19px;top: 3px;border-style: none;display:none'/></a></li>"
                     Next
                     If hdnIpPageFirstTimeLoad.Value Then
                         hdnIpPageFirstTimeLoad.Value = False
@@ -538,7 +542,7 @@ Public Class EMR_DoctorHome
                         strLiActive = ""
                         strChecked = ""
                         For recI = 0 To nsCodeList.Length - 1
-                            If rownurse("OutletNSCodeList").ToString.Contains(nsCodeList(recI)) Then
+                            If rownurse("OutletNSCodeList").ToString.Split(",").Contains(nsCodeList(recI)) Then
                                 strLiActive = " class='Active' "
                                 strChecked = " checked='checked' "
                             End If
@@ -559,7 +563,7 @@ Public Class EMR_DoctorHome
                 strTemp = strTemp & "<input type='button' class='NewButton' id='btnNurseClose' value='Cancel' runat='server' style='width: 55px;margin-left: 4px;display:none' />"
                 divNurseStationSel.InnerHtml = strTemp
 
-                If objSettingsDto.NsListSelect = False Then
+                If objSettingsDto.NsListSelect = False And hdnNSCode.Value = "" Then
                     hdnNSCode.Value = "X"
                 End If
 
@@ -642,6 +646,7 @@ Public Class EMR_DoctorHome
             Next
             If nGroupId > 0 Then
                 strMenu.AppendLine("</article>")
+                strMenu.AppendLine("</div>")
             End If
 
             If dtMenu.Rows.Count > 0 Then
@@ -672,11 +677,11 @@ Public Class EMR_DoctorHome
     Protected Sub btnChangeDoctor_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnChangeDoctor.ServerClick
         Dim objFunc As New GenFunction
 
-        Load_Details()
-
         If hdnDocCode.Value.Trim.Length > 0 Then
             Session("DoCode") = hdnDocCode.Value
         End If
+
+        Load_Details()
         btnChangeDoctor.Attributes.Add("data-docchanged", "Y")
     End Sub
 

@@ -35,8 +35,8 @@ INSERT INTO marked_doctor VALUES
     ('NUR1', 'MH1', 'D2', 'O');
 
 INSERT INTO outlet VALUES ('OU1', 'WARD A', 1), ('OU2', 'INTENSIVE CARE', 2);
-INSERT INTO nurse_station VALUES ('NS1', 'OU1'), ('NS2', 'OU1'), ('NS3', 'OU2');
-INSERT INTO doctor_nurse_station VALUES ('D1', 'NS1'), ('D1', 'NS2'), ('D3', 'NS3');
+INSERT INTO nurse_station VALUES ('NS1', 'OU1'), ('NS2', 'OU1'), ('NS12', 'OU2');
+INSERT INTO doctor_nurse_station VALUES ('D1', 'NS1'), ('D1', 'NS2'), ('D3', 'NS12');
 
 INSERT INTO menu_group VALUES (1, 'Clinical', 'WE'), (2, 'Reports', 'WE'), (3, 'Home Tabs', 'WE'), (4, 'Common Lists', 'MIS');
 

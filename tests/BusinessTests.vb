@@ -25,7 +25,7 @@ Public Class BusinessTests
     <Fact>
     Public Sub NurseStationsAreThoseOfEachDoctorInTheList()
         Dim Stations = New NurseStationBLL().GetDrwiseNurseStations("D1,D3")
-        Assert.Equal("NS1,NS2,NS3", Column(Stations, "NS_CODE"))
+        Assert.Equal("NS1,NS2,NS12", Column(Stations, "NS_CODE"))
         Assert.Equal("OU1,OU1,OU2", Column(Stations, "outletcode"))
         Assert.Equal(0, New NurseStationBLL().GetDrwiseNurseStations("D2").Rows.Count)
     End Sub

@@ -7,7 +7,7 @@ Public Class JobTests
     Public Sub HeaderShowsTheHospitalTheUserTheDateTheLogoAndTheFooter()
         Dim Html = Site.SignIn("DR1", "MH1", "D1").Html
         Assert.Contains(">City Care Hospital</h1>", Html)
-        Assert.Contains(">1 Main Street, Ernakulam, Kerala, 682011</h2>", Html)
+        Assert.Contains(">12 Park Road</h2>", Html)
         Assert.Matches("<span class=""UserName"">\s*Anita Menon</span><br />\s*<span class=""TextNormal"">\s*Consultant</span>", Html)
         Assert.Contains(DateTime.Today.ToString("dd dddd, MMM yyyy", Globalization.CultureInfo.InvariantCulture), Html)
         Assert.Contains("<img src=""../Img/ProductLogo.png""", Html)
@@ -23,6 +23,9 @@ Public Class JobTests
         Assert.Contains(">9800000001</span>", Html)
         Assert.Contains("Change Doctor</span>", Html)
         Assert.Contains("<li data-docode=D1><a href='#'  class='Active'  >Dr Anita Menon</a></li><li data-docode=D2><a href='#'  >Dr Ravi Kumar</a></li>", Html)
+        Html = Site.SignIn("DR1", "MH1", "D9").Html
+        Assert.Contains(">All</span>", Html)
+        Assert.Contains("<li data-docode=D1><a href='#'  >Dr Anita Menon</a></li>", Html)
     End Sub
 
     <Fact>
@@ -31,6 +34,7 @@ Public Class JobTests
         Browser.PostBack("ctl00$btnChangeDoctor", "hdnDocCode", "D2")
         Assert.Contains(">Dr Ravi Kumar</span>", Browser.Html)
         Assert.Contains("<li data-docode=D2><a href='#'  class='Active'  >", Browser.Html)
+        Assert.Equal("N", Browser.Field("hdnPageAutoRefresh"))
         Browser.Open(Home)
         Assert.Contains(">Dr Ravi Kumar</span>", Browser.Html)
         Assert.Equal("D2", Browser.Field("hdnDocCode"))
@@ -42,23 +46,33 @@ Public Class JobTests
         Browser.PostBack("ctl00$btnChangeDoctor", "hdnOPIP", "Ip", "hdnDocCodeTemp", "D1,D3")
         Assert.Contains("Select Doctors", Browser.Html)
         Assert.Contains(">Selected Doctor&#39;s</span>", Browser.Html)
-        Assert.Contains("<li data-docode=D3 data-docname=Sara Joseph><a href='#'  class='Active'  >Dr Sara Joseph", Browser.Html)
+        Assert.Contains("<li data-docode=D3 data-docname=""Sara Joseph""><a href='#'  class='Active'  >Dr Sara Joseph", Browser.Html)
         Assert.Contains("<li data-Nscode=NS1,NS2><a href='#'  class='Active'  >Ward A", Browser.Html)
-        Assert.Contains("<li data-Nscode=NS3><a href='#'  class='Active'  >Intensive Care", Browser.Html)
+        Assert.Contains("<li data-Nscode=NS12><a href='#'  class='Active'  >Intensive Care", Browser.Html)
         Assert.Contains("<div id=""DivNurseStation"" style=""display: inline;"">", Browser.Html)
         Browser.PostBack("ctl00$btnChangeDoctor", "hdnOPIP", "Ip", "hdnDocCodeTemp", "D3")
         Assert.Contains(">Dr Sara Joseph</span>", Browser.Html)
         Assert.DoesNotContain("Ward A", Browser.Html)
+        Browser = Site.SignIn("DR1", "MH1", "D9")
+        Browser.PostBack("ctl00$btnChangeDoctor", "hdnOPIP", "Ip", "hdnDocCodeTemp", "D1,D3")
+        Assert.Contains("<li data-Nscode=NS12>", Browser.Html)
     End Sub
 
     <Fact>
     Public Sub ChangeNursingStationMakesTheChosenActive()
         Dim Browser = Site.SignIn("DR1", "MH1", "D1")
         Browser.PostBack("ctl00$btnChangeDoctor", "hdnOPIP", "Ip", "hdnDocCodeTemp", "D1,D3")
-        Browser.PostBack("ctl00$BtnChangeNS", "hdnNSCode", "NS3")
+        Browser.PostBack("ctl00$BtnChangeNS", "hdnNSCode", "NS12")
         Assert.Contains("<li data-Nscode=NS1,NS2><a href='#'  >Ward A", Browser.Html)
-        Assert.Contains("<li data-Nscode=NS3><a href='#'  class='Active'  >Intensive Care", Browser.Html)
-        Assert.Equal("NS3", Browser.Field("hdnNSCode"))
+        Assert.Contains("<li data-Nscode=NS12><a href='#'  class='Active'  >Intensive Care", Browser.Html)
+        Assert.Equal("NS12", Browser.Field("hdnNSCode"))
+        Browser.PostBack("ctl00$BtnChangeNS", "hdnNSCode", "NS1,NS2")
+        Assert.Contains("<li data-Nscode=NS12><a href='#'  >Intensive Care", Browser.Html)
+        Browser = Site.SignIn("DR1", "MH1", "D2")
+        Browser.PostBack("ctl00$btnChangeDoctor", "hdnOPIP", "Ip", "hdnDocCodeTemp", "D1,D3")
+        Assert.Equal("X", Browser.Field("hdnNSCode"))
+        Browser.PostBack("ctl00$BtnChangeNS", "hdnNSCode", "NS12")
+        Assert.Equal("NS12", Browser.Field("hdnNSCode"))
     End Sub
 
     <Fact>
@@ -68,6 +82,7 @@ Public Class JobTests
         Assert.Contains("<div id='11' data-url='../EMR/Vitals.aspx?Ou=OU1&User=DR1&Name=dr1&Ho=MH1&Doc=D1&Nsubmenuid=11&Submenuid=1&Module=EMR' class='SMenu '>Vitals</div>", Html)
         Assert.Contains("<div id='12' data-url='../MIS/Report.aspx?Nsubmenuid=12&Code=7&Submenuid=2&Module=MIS' class='SMenu '>Census Report</div>", Html)
         Assert.Contains("class='SMenu ExtUrl'>Lab Portal</div>", Html)
+        Assert.Matches("Census Report</div>\s*</article>\s*</div>\s*</section>", Html)
         Assert.Contains("$('#divHomeMenu').show();", Html)
         Assert.Matches("<div id='ToolBar1' class='ToolBar'>Tools <a href='#' id='tb11' class='SMenu' data-url='../EMR/Vitals.aspx\?Ou=OU1&amp;[^']*' title='Vitals'>Vitals</a> </div>", Html)
     End Sub
@@ -141,9 +156,14 @@ Public Class JobTests
     Public Sub AnErrorIsLoggedAndThePageStillRenders()
         Dim Log = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../site/App_Data/EMR.log")
         Dim Before = If(IO.File.Exists(Log), IO.File.ReadAllText(Log).Length, 0)
-        Dim Html = Site.SignIn("DR1", "MH1", "D9").Html
-        Assert.Contains(">City Care Hospital</h1>", Html)
-        Assert.Contains("Method : FillHospitalInfo , Exception: Index was out of range", IO.File.ReadAllText(Log).Substring(Before))
+        Site.Sql("ALTER TABLE hospital RENAME TO hospital_gone")
+        Try
+            Dim Html = Site.SignIn("DR1", "MH1", "D1").Html
+            Assert.Matches("<span class=""UserName"">\s*Anita Menon</span>", Html)
+            Assert.Contains("Method : Page_Load , Exception: 42P01: relation ""hospital"" does not exist", IO.File.ReadAllText(Log).Substring(Before))
+        Finally
+            Site.Sql("ALTER TABLE hospital_gone RENAME TO hospital")
+        End Try
     End Sub
 
     <Fact>
