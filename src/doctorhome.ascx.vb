@@ -187,8 +187,6 @@ Public Class EMR_DoctorHome
         Dim objHospBll As New HospitalBLL
         Dim objHospDto As New HospitalDto
         Dim objMultHospBLL As New MultiHospitalBLL
-        Dim objSplBLL As New SpecialityBLL
-        Dim objSplDto As New SpecialityDto
         Dim objCriteria As New Core.Criteria
         Dim objHospSettings As New HospitalSettingsDto
         Dim objSettingsBLL As New SettingsBLL
@@ -201,7 +199,6 @@ Public Class EMR_DoctorHome
             Dim rowDocAdd As DataRow
             Dim saCodeList() As String
             Dim nsCodeList() As String
-            Dim fstRecord As String
             objHospDto = objHospBll.Retrieve(objCriteria)(0)
 
             'Case 1 :CentralHospital,CenHosp Name, Md_Address
@@ -277,9 +274,8 @@ Public Class EMR_DoctorHome
 
             End If
 
-            Dim seperators As Char() = New Char(0) {","c}
-            strAdd = strAdd.Trim().TrimEnd(seperators)
-            lblHospitalAddress.InnerText = strAdd.Trim().TrimEnd(seperators)
+            strAdd = strAdd.Trim().TrimEnd(","c)
+            lblHospitalAddress.InnerText = strAdd.Trim().TrimEnd(","c)
 
             'Case 2:
             dtMultDocs = objHospBll.GetMultiHospital(Session("usercode"), Session("HoCode"))
@@ -432,7 +428,6 @@ Public Class EMR_DoctorHome
                                 End If
                             Next
                         Else
-                            fstRecord = hdnDocCodeTemp.Value
                             If hdnOPIP.Value = "Ip" And hdnIpPageFirstTimeLoad.Value Then
                                 strLiActive = " class='Active' "
                                 strChecked = " checked='checked' "
@@ -675,8 +670,6 @@ Public Class EMR_DoctorHome
     End Sub
 
     Protected Sub btnChangeDoctor_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnChangeDoctor.ServerClick
-        Dim objFunc As New GenFunction
-
         If hdnDocCode.Value.Trim.Length > 0 Then
             Session("DoCode") = hdnDocCode.Value
         End If

@@ -107,7 +107,4 @@ Namespace Cylaza.Mediware.CAS
         End Function
     End Class
 
-    Public Class SpecialityBLL
-    End Class
-
 End Namespace

@@ -33,7 +33,4 @@ Namespace Cylaza.Mediware.CAS.Domain
         Public Property UserLoginValidityIntervel As Integer
     End Class
 
-    Public Class SpecialityDto
-    End Class
-
 End Namespace
