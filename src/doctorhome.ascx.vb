@@ -181,7 +181,7 @@ Public Class EMR_DoctorHome
     End Sub
 
     Private Sub FillHospitalInfo()
-        Dim strFun As New GenFunction
+        Dim objFunc As New GenFunction
         Dim objDocBLL As New DoctorBLL
         Dim objDto As New DoctorDto
         Dim objHospBll As New HospitalBLL
@@ -293,13 +293,13 @@ Public Class EMR_DoctorHome
             End If
 
             ''''Doctor Info'''''''''
-            Dim strDryID As String = hdnDocCode.Value
-            If strDryID.Trim.Length > 0 Then
+            Dim strDrID As String = hdnDocCode.Value
+            If strDrID.Trim.Length > 0 Then
                 If Session("DoCode") = "" Then
-                    Session("DoCode") = strDryID.Trim
+                    Session("DoCode") = strDrID.Trim
                 End If
             Else
-                strDryID = Session("DoCode")
+                strDrID = Session("DoCode")
             End If
 
 
@@ -333,9 +333,9 @@ Public Class EMR_DoctorHome
                     lblDocSpeciality.InnerText = ""
                 End If
             Else
-                If Len(strDryID) > 0 Then
+                If Len(strDrID) > 0 Then
                     objCriteria.Clear()
-                    objCriteria.Add("DoCode", "=", strDryID, "")
+                    objCriteria.Add("DoCode", "=", strDrID, "")
                     objDto = objDocBLL.Retrieve(objCriteria).FirstOrDefault()
                     If Not (objDto Is Nothing) Then
                         lblDocName.InnerText = objDto.Salutation & " " & StrConv(objDto.DocName, VbStrConv.ProperCase)
@@ -467,7 +467,7 @@ Public Class EMR_DoctorHome
                 If dtMultDocs.Rows.Count > 1 Then
                     strTemp = "<span class='DocSelTitle' style='margin-left: 0px;margin-top: 0px;width: 100%;box-sizing: border-box;'>Change Doctor</span> <img id='imgDocClose' src='../Img/whiteclose.png' title='Close' class='BoxClose'><ul>"
                     For Each rowDocAdd In dtMultDocs.Select("", "DOC_NAME")
-                        If rowDocAdd("DO_CODE") = strDryID Then
+                        If rowDocAdd("DO_CODE") = strDrID Then
                             strLiActive = " class='Active' "
                         Else
                             strLiActive = ""
@@ -572,9 +572,9 @@ Public Class EMR_DoctorHome
                 divNurseStationSel.InnerHtml = ""
                 RunScript("$('#divNurseStationSel').hide();", True)
             End If
-            strFun.RunScript(Me, "SelectBoxCheckForIfAllIpDocSelected();", False)
+            objFunc.RunScript(Me, "SelectBoxCheckForIfAllIpDocSelected();", False)
         Catch ex As Exception
-            strFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            objFunc.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
 
     End Sub
