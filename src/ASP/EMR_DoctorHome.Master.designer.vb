@@ -54,7 +54,7 @@ Partial Public Class emr_doctorhome_master
         Me.Masterhead = ctrl
         ctrl.ID = "Masterhead"
         If Me.ContentTemplates IsNot Nothing Then
-            __Template_Masterhead = CType(Me.ContentTemplates("Masterhead"), ITemplate)
+            __Template_Masterhead = Me.ContentTemplates("Masterhead")
         End If
         If __Template_Masterhead IsNot Nothing Then
             Me.InstantiateInContentPlaceHolder(ctrl, __Template_Masterhead)
@@ -253,9 +253,8 @@ Partial Public Class emr_doctorhome_master
         Me.DivTopHeader = ctrl
         ctrl.ID = "DivTopHeader"
         CType(ctrl, IAttributeAccessor).SetAttribute("class", "TopHeader")
-        Dim idleTimeField As HtmlInputHidden = Me.__BuildControlhdnIdleTime()
         Dim parser As IParserAccessor = ctrl
-        parser.AddParsedSubObject(idleTimeField)
+        parser.AddParsedSubObject(Me.__BuildControlhdnIdleTime())
         parser.AddParsedSubObject(Me.__BuildControlhidHideHome())
         parser.AddParsedSubObject(Me.__BuildControlhdnPageAutoRefresh())
         parser.AddParsedSubObject(Me.__BuildControlhdnCentralHosp())
@@ -611,9 +610,8 @@ Partial Public Class emr_doctorhome_master
 
     <DebuggerNonUserCode()> _
     Private Sub __BuildControl__control2(ByVal __ctrl As Control)
-        Dim stopConsultField As HtmlInputHidden = Me.__BuildControlhdnEnableStopconsult()
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(stopConsultField)
+        parser.AddParsedSubObject(Me.__BuildControlhdnEnableStopconsult())
         parser.AddParsedSubObject(Me.__BuildControldivHomeMenu())
         parser.AddParsedSubObject(Me.__BuildControlspnFrom())
         parser.AddParsedSubObject(Me.__BuildControlspnTo())
@@ -674,11 +672,11 @@ Partial Public Class emr_doctorhome_master
         __w.Write(vbCrLf & "                <div id=""DivUserInfo"" style=""margin-top: 3px;"">" & vbCrLf & "                    ")
         parameterContainer.Controls(15).RenderControl(__w)
         Me.WriteUTF8ResourceString(__w, 2581, 913, True)
-        __w.Write(StrConv(CStr(IIf(Me.Session("UserRealName").ToString().Trim().Length > 0, Me.Session("UserRealName"), Me.Session("UserName"))), VbStrConv.ProperCase))
+        __w.Write(StrConv(IIf(Me.Session("UserRealName").ToString().Trim().Length > 0, Me.Session("UserRealName"), Me.Session("UserName")), VbStrConv.ProperCase))
         __w.Write("</span><br />" & vbCrLf & "                            <span class=""TextNormal"">" & vbCrLf & "                                ")
-        __w.Write(StrConv(CStr(Me.Session("Designation")), VbStrConv.ProperCase))
+        __w.Write(StrConv(Me.Session("Designation"), VbStrConv.ProperCase))
         Me.WriteUTF8ResourceString(__w, 3494, 454, True)
-        __w.Write(StrConv(CStr(IIf(Me.Session("UserRealName").ToString().Trim().Length > 0, Me.Session("UserRealName"), Me.Session("UserName"))), VbStrConv.ProperCase))
+        __w.Write(StrConv(IIf(Me.Session("UserRealName").ToString().Trim().Length > 0, Me.Session("UserRealName"), Me.Session("UserName")), VbStrConv.ProperCase))
         __w.Write("</span>" & vbCrLf & "                    ")
         parameterContainer.Controls(16).RenderControl(__w)
         __w.Write(vbCrLf & "                    ")
@@ -789,7 +787,7 @@ Partial Public Class emr_doctorhome_master
         Me.DoctorContentPlaceHolder = ctrl
         ctrl.ID = "DoctorContentPlaceHolder"
         If Me.ContentTemplates IsNot Nothing Then
-            __Template_DoctorContentPlaceHolder = CType(Me.ContentTemplates("DoctorContentPlaceHolder"), ITemplate)
+            __Template_DoctorContentPlaceHolder = Me.ContentTemplates("DoctorContentPlaceHolder")
         End If
         If __Template_DoctorContentPlaceHolder IsNot Nothing Then
             Me.InstantiateInContentPlaceHolder(ctrl, __Template_DoctorContentPlaceHolder)
@@ -835,8 +833,7 @@ Partial Public Class emr_doctorhome_master
 
     <DebuggerNonUserCode()> _
     Private Sub __BuildControl__control3(ByVal __ctrl As ListItemCollection)
-        Dim item As ListItem = Me.__BuildControl__control4()
-        __ctrl.Add(item)
+        __ctrl.Add(Me.__BuildControl__control4())
     End Sub
 
     <DebuggerNonUserCode()> _
@@ -886,9 +883,8 @@ Partial Public Class emr_doctorhome_master
 
     <DebuggerNonUserCode()> _
     Private Sub __BuildControlTree(ByVal __ctrl As emr_doctorhome_master)
-        Dim headPlaceHolder As ContentPlaceHolder = Me.__BuildControlMasterhead()
         Dim parser As IParserAccessor = __ctrl
-        parser.AddParsedSubObject(headPlaceHolder)
+        parser.AddParsedSubObject(Me.__BuildControlMasterhead())
         parser.AddParsedSubObject(Me.__BuildControlform1())
         __ctrl.SetRenderMethodDelegate(New RenderMethod(AddressOf Me.__Render__control1))
     End Sub
